@@ -76,7 +76,7 @@ Public Class frmAddGroup
 
             ' Line breaks are stripped, so after WriteLine the file holds all records on one line
             ' plus one trailing newline.
-            Line = Replace(Line, vbCrLf, "")
+            Line = Replace(Line, Environment.NewLine, "")
 
             ' Edit state is cleared before writing, so frmAddGroup_Load starts the next visit with
             ' an empty member list.

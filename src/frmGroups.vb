@@ -6,7 +6,7 @@ Public Class frmGroups
         MyBase.New()
         InitializeComponent()
         ' Must be set before getList, which reads groups.dat from this folder.
-        GlobalVar.AppPath = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase.ToString)
+        GlobalVar.AppPath = Path.GetDirectoryName(New Uri(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase).LocalPath)
         getList()
         selectNode()
     End Sub
@@ -74,10 +74,10 @@ Public Class frmGroups
         If MsgBox("Are you sure you want to delete this group?", MsgBoxStyle.YesNo, _
             "Confirmation:") = MsgBoxResult.Yes Then
             If TreeView1.SelectedNode.Tag = "" Then
-                GlobalVar.g_strName = Replace(GlobalVar.g_strName, ";" & TreeView1.SelectedNode.Parent.Tag, "")
+                GlobalVar.g_strName = Replace(GlobalVar.g_strName, ";" & TreeView1.SelectedNode.Parent.Text, "")
                 TreeView1.SelectedNode.Parent.Remove()
             Else
-                GlobalVar.g_strName = Replace(GlobalVar.g_strName, ";" & TreeView1.SelectedNode.Tag, "")
+                GlobalVar.g_strName = Replace(GlobalVar.g_strName, ";" & TreeView1.SelectedNode.Text, "")
                 TreeView1.SelectedNode.Remove()
             End If
             For intLoop = 0 To TreeView1.Nodes.Count - 1

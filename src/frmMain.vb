@@ -19,7 +19,7 @@ Public Class frmMain
 
         'Add any initialization after the InitializeComponent() call
 
-        GlobalVar.AppPath = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase.ToString)
+        GlobalVar.AppPath = Path.GetDirectoryName(New Uri(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase).LocalPath)
 
         ' The order matters: selectNode needs the nodes that getList loads, and showMenu enables
         ' items by node count.
@@ -183,7 +183,7 @@ Public Class frmMain
         ' after it are cut off to leave the address.
         arrayPhone = Split(strMobiles, "[:]")
         For tmp = 0 To UBound(arrayPhone)
-            Dim arrayVal As Array = Split(arrayPhone(tmp), "[<]")
+            Dim arrayVal As Array = Split(Replace(arrayPhone(tmp), "[%]", ""), "[<]")
             Dim strXX As String
             strXX = Mid(arrayVal.GetValue(1), 1, Len(arrayVal.GetValue(1)) - 3)
             objSMS.To.Add(New Recipient(strXX))

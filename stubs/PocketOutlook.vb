@@ -42,26 +42,17 @@ Namespace InTheHand.WindowsMobile.PocketOutlook
             tokens = (From m As Match In Regex.Matches(filter, "\[\w+\]|""[^""]*""|>=|<=|[()]|\w+") Select m.Value).ToArray()
             pos = 0
             Dim found As New ContactCollection
-            found.AddRange(Me.Where(ParseOr()))
+            found.AddRange(Me.Where(ParseJoined("OR")))
             Return found
         End Function
 
-        Private Function ParseOr() As Func(Of Contact, Boolean)
-            Dim test As Func(Of Contact, Boolean) = ParseAnd()
-            Do While pos < tokens.Length AndAlso tokens(pos).ToUpper() = "OR"
+        ''' <summary>Terms joined by word: OR joins what AND joins, and AND binds closer.</summary>
+        Private Function ParseJoined(ByVal word As String) As Func(Of Contact, Boolean)
+            Dim test As Func(Of Contact, Boolean) = If(word = "OR", ParseJoined("AND"), ParseTerm())
+            Do While pos < tokens.Length AndAlso tokens(pos).ToUpper() = word
                 pos += 1
-                Dim left As Func(Of Contact, Boolean) = test, right As Func(Of Contact, Boolean) = ParseAnd()
-                test = Function(c) left(c) OrElse right(c)
-            Loop
-            Return test
-        End Function
-
-        Private Function ParseAnd() As Func(Of Contact, Boolean)
-            Dim test As Func(Of Contact, Boolean) = ParseTerm()
-            Do While pos < tokens.Length AndAlso tokens(pos).ToUpper() = "AND"
-                pos += 1
-                Dim left As Func(Of Contact, Boolean) = test, right As Func(Of Contact, Boolean) = ParseTerm()
-                test = Function(c) left(c) AndAlso right(c)
+                Dim left As Func(Of Contact, Boolean) = test, right As Func(Of Contact, Boolean) = If(word = "OR", ParseJoined("AND"), ParseTerm())
+                test = Function(c) If(word = "OR", left(c) OrElse right(c), left(c) AndAlso right(c))
             Loop
             Return test
         End Function
@@ -69,7 +60,7 @@ Namespace InTheHand.WindowsMobile.PocketOutlook
         Private Function ParseTerm() As Func(Of Contact, Boolean)
             If tokens(pos) = "(" Then
                 pos += 1
-                Dim inner As Func(Of Contact, Boolean) = ParseOr()
+                Dim inner As Func(Of Contact, Boolean) = ParseJoined("OR")
                 pos += 1 ' the closing ")"
                 Return inner
             End If

@@ -101,6 +101,27 @@ Public Class MainListTests
     End Sub
 
     <Fact>
+    Public Sub EachBackItemShowsANewListAndHidesItsForm()
+        Dim frm As New frmMain
+        frm.MenuItem7.PerformClick()
+        Dim groups As frmGroups = Shown(Of frmGroups)()
+        groups.MenuItem3.PerformClick()
+        Dim add As frmAddGroup = Shown(Of frmAddGroup)()
+
+        add.MenuItem3.PerformClick() ' Back to Groups
+        add.MenuItem5.PerformClick() ' Back to Home
+        groups.MenuItem1.PerformClick() ' Back
+        frm.MenuItem3.PerformClick()
+        Shown(Of NewSMS)().MenuItem3.PerformClick() ' Back to Home
+        frm.MenuItem15.PerformClick()
+        Shown(Of frmSMSVote)().MenuItem2.PerformClick() ' Back
+
+        Assert.Equal(4, Application.OpenForms.OfType(Of frmMain)().Count(Function(f) f.Visible))
+        Assert.Equal(1, Application.OpenForms.OfType(Of frmGroups)().Count(Function(f) f.Visible))
+        Assert.Equal(5, Application.OpenForms.OfType(Of Form)().Count(Function(f) f.Visible))
+    End Sub
+
+    <Fact>
     Public Sub FirstStartSchedulesSenderOnce()
         Write("app.dat", "")
         Call New frmMain().Show()

@@ -8,7 +8,7 @@ Imports System.Text.RegularExpressions
 Namespace InTheHand.WindowsMobile.PocketOutlook
 
     Public Class OutlookSession
-        ''' <summary>The phone's contacts, read anew from contacts.txt.</summary>
+        ''' <summary>The phone's contacts, read from contacts.txt when the session is made.</summary>
         Public ReadOnly Property Contacts As New ContactFolder
     End Class
 

@@ -40,8 +40,8 @@ Public Class frmAddGroup
                 Exit Sub
             End If
 
-            ' A plain substring search of g_strName for ";" followed by the typed name.
-            If InStr(g_strName, ";" & txtGrpName.Text) > 0 Then
+            ' Looks for the typed name between ";" marks in g_strName, so only a whole name matches.
+            If InStr(g_strName & ";", ";" & txtGrpName.Text & ";") > 0 Then
                 MsgBox("Contact Group Name already exists. Please assign another.", 64, "Information:")
                 txtGrpName.Focus()
                 Exit Sub

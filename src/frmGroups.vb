@@ -41,15 +41,16 @@ Public Class frmGroups
         ' more are skipped.
         GlobalVar.grp_Members = Mid(strType, intPos + 3)
         ' Gathers every other group's record, each followed by "[@]", so the group being edited is
-        ' left out.
+        ' left out. A visit left by Back must not leave its records behind.
+        GlobalVar.g_strGrp = ""
         For i = 0 To TreeView1.Nodes.Count - 1
             If TreeView1.Nodes(i).Tag <> "" And _
                 TreeView1.Nodes(i).Tag <> strType Then
                 GlobalVar.g_strGrp = GlobalVar.g_strGrp & TreeView1.Nodes(i).Tag & "[@]"
             End If
         Next
-        ' Takes this group's name out of the ";"-joined name list.
-        GlobalVar.g_strName = Replace(GlobalVar.g_strName, ";" & GlobalVar.grp_Name, "")
+        ' Takes this group's name, whole, out of the ";"-joined name list.
+        GlobalVar.g_strName = Replace(GlobalVar.g_strName & ";", ";" & GlobalVar.grp_Name & ";", ";").TrimEnd(";"c)
         objfrm = New frmAddGroup
         objfrm.Show()
         Me.Hide()
@@ -74,10 +75,10 @@ Public Class frmGroups
         If MsgBox("Are you sure you want to delete this group?", MsgBoxStyle.YesNo, _
             "Confirmation:") = MsgBoxResult.Yes Then
             If TreeView1.SelectedNode.Tag = "" Then
-                GlobalVar.g_strName = Replace(GlobalVar.g_strName, ";" & TreeView1.SelectedNode.Parent.Text, "")
+                GlobalVar.g_strName = Replace(GlobalVar.g_strName & ";", ";" & TreeView1.SelectedNode.Parent.Text & ";", ";").TrimEnd(";"c)
                 TreeView1.SelectedNode.Parent.Remove()
             Else
-                GlobalVar.g_strName = Replace(GlobalVar.g_strName, ";" & TreeView1.SelectedNode.Text, "")
+                GlobalVar.g_strName = Replace(GlobalVar.g_strName & ";", ";" & TreeView1.SelectedNode.Text & ";", ";").TrimEnd(";"c)
                 TreeView1.SelectedNode.Remove()
             End If
             For intLoop = 0 To TreeView1.Nodes.Count - 1
@@ -131,6 +132,7 @@ Public Class frmGroups
         Dim sr As TextReader = New StreamReader(GlobalVar.AppPath & "\groups.dat")
         temp = sr.ReadToEnd
         sr.Close()
+        GlobalVar.g_strName = ""
         ' Without any "[@]" the file holds no groups and the tree stays empty.
         If InStr(temp, "[@]") > 0 Then
             Dim arrGroups As Array = Split(temp, "[@]")
@@ -145,8 +147,8 @@ Public Class frmGroups
                     arrP = Split(arrGroups.GetValue(x), "~}")
                     arrPN = Split(arrP.GetValue(1), "[:]")
                     TreeView1.Nodes.Add(Mid(arrP.GetValue(0), 6)).Tag = arrGroups.GetValue(x)
-                    ' Builds the name list as ";name1;name2", matching the ";" & name pattern
-                    ' removed on edit and delete.
+                    ' Builds the name list as ";name1;name2", from which edit and delete remove a
+                    ' name between ";" marks.
                     GlobalVar.g_strName = GlobalVar.g_strName & ";" & Mid(arrP.GetValue(0), 6)
                     For j = 0 To UBound(arrPN)
                         strContactList = Trim(arrPN.GetValue(j))

@@ -329,7 +329,7 @@ Public Class frmMain
         ' A working area wider than it is tall is landscape: list and message sit side by side.
         ' The portrait values match the designer layout.
         If System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Height < System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Width Then
-            TreeView1.Width = 250
+            TreeView1.Width = 165
             TreeView1.Height = 132
             dispMsg.Left = 165
             dispMsg.Top = 40

@@ -40,7 +40,10 @@ Public Class GroupTests
     <Fact>
     Public Sub EditReplacesTheRecord()
         Write("groups.dat", Work & Home & vbLf)
+        ' An edit left by Back to Groups, then taken up again.
         Call New frmGroups().MenuItem4.PerformClick()
+        Shown(Of frmAddGroup)().MenuItem3.PerformClick()
+        Shown(Of frmGroups)().MenuItem4.PerformClick()
         Dim frm As frmAddGroup = Shown(Of frmAddGroup)()
         Assert.Equal("Work", frm.txtGrpName.Text)
         Assert.Equal({"Smith, Anna <0711000001>", "Doe, Adam <0713000003>"}, Texts(frm.lstMembers.Nodes))

@@ -31,6 +31,10 @@ Public Class MainListTests
         frm.TreeView1.SelectedNode = frm.TreeView1.Nodes(1)
 
         Assert.Equal("To: Doe, Adam <0713000003>" & vbCrLf & vbCrLf & "Message: Old", frm.dispMsg.Text)
+
+        ' xvfb-run's screen is wider than tall: on a resize the list ends where the preview starts.
+        frm.Width += 10
+        Assert.Equal(frm.dispMsg.Left, frm.TreeView1.Right)
     End Sub
 
     <Fact>

@@ -24,7 +24,7 @@ Public Class frmAddGroup
         'move the data into the grp txt file
         Dim tw As IO.TextWriter
         Dim tr As IO.TextReader
-        Dim sline, group, s As String
+        Dim sline, group As String
 
         Dim i As Int16
 
@@ -54,11 +54,10 @@ Public Class frmAddGroup
             ' "A[:]B".
             group = Mid(group, 4)
 
-            s = txtGrpName.Text
             ' One record per group: "[%]{~" & name & "~} " & members & "[%][@]". Any "[%]" inside
             ' member data is removed so it cannot be read as a record marker. Example: group Work
             ' with one member gives "[%]{~Work~} Smith, Jo [<]0712[>][%][@]".
-            sline = "[%]{~" & s & "~} " & Replace(group, "[%]", "") & "[%][@]"
+            sline = "[%]{~" & txtGrpName.Text & "~} " & Replace(group, "[%]", "") & "[%][@]"
 
 
             ' Read edit group file
@@ -134,14 +133,11 @@ Public Class frmAddGroup
 
 
     Private Sub txtGrpName_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtGrpName.GotFocus
-        Dim mysip As New SIP
         SIP.Visible = True
     End Sub
 
     Private Sub txtGrpName_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtGrpName.LostFocus
 
-
-        Dim mysip As New SIP
         SIP.Visible = False
 
     End Sub
@@ -161,7 +157,7 @@ Public Class frmAddGroup
             ' "%".
             words = Split(grp_Members, "[:]")
             For i = 0 To UBound(words, 1)
-                word = Trim(CType(words.GetValue(i), String))
+                word = Trim(words.GetValue(i))
                 ctcName = Replace(word, "[", "")
                 ctcName = Replace(ctcName, "]", "")
                 ctcName = Replace(ctcName, "%", "")
@@ -273,7 +269,7 @@ Public Class frmAddGroup
             End If
 
             ' Contacts with no mobile number are skipped. The tag format is "name [<]number[>]".
-            ino = CType(oContact.MobileTelephoneNumber, Char())
+            ino = oContact.MobileTelephoneNumber
             If Not ino = "" Then
                 TreeView3.Nodes.Add(iname).Tag = iname & " [<]" & ino & "[>]"
             End If
@@ -327,7 +323,7 @@ Public Class frmAddGroup
                 End If
 
 
-                ino = CType(oContact.MobileTelephoneNumber, Char())
+                ino = oContact.MobileTelephoneNumber
                 If Not ino = "" Then
                     TreeView1.Nodes.Add(iname).Tag = iname & " [<]" & ino & "[>]"
                 End If

@@ -34,8 +34,8 @@ Public Class frmMain
     ''' </summary>
     Sub getList()
 
-        Dim tmpSMS, arrayMain As String
-        Dim i, j, k, x, y As Short
+        Dim tmpSMS As String
+        Dim x As Short
         Dim arrayData, arrayVal As Array
         Dim dtVal As DateTime
         Dim strTmp, strMsg As String
@@ -87,7 +87,7 @@ Public Class frmMain
     ''' node is picked.
     ''' </summary>
     Sub selectNode()
-        Dim SIP1 As New SIP, tmpMobiles, tmpNum As String, tmp As Short, arrayTmp, arraySub As Array, i As Short
+        Dim tmpMobiles, tmpNum As String, tmp As Short, arrayTmp, arraySub As Array, i As Short
         SIP.Visible = False 'hides or shows the input panel
 
         ' MenuItem4_Click appends to g_strSMS without clearing it, so the clearing happens here.
@@ -168,11 +168,9 @@ Public Class frmMain
         Cursor.Show()
 
         Dim strSmsMsg, strMobiles, strMobileNo As String
-        Dim arraySmsData, arrayPhone, arraySub As Array
-        Dim tmp As Short, i As Short
-        Dim str1 As String, str As String, dateNow As DateTime
+        Dim arrayPhone, arraySub As Array
+        Dim tmp As Short
 
-        dateNow = CDate(TreeView1.SelectedNode.Text)
         arraySub = Split(TreeView1.SelectedNode.Tag, "[~]")
         strMobiles = arraySub.GetValue(0)
         strSmsMsg = arraySub.GetValue(1)
@@ -184,9 +182,8 @@ Public Class frmMain
         arrayPhone = Split(strMobiles, "[:]")
         For tmp = 0 To UBound(arrayPhone)
             Dim arrayVal As Array = Split(Replace(arrayPhone(tmp), "[%]", ""), "[<]")
-            Dim strXX As String
-            strXX = Mid(arrayVal.GetValue(1), 1, Len(arrayVal.GetValue(1)) - 3)
-            objSMS.To.Add(New Recipient(strXX))
+            strMobileNo = Mid(arrayVal.GetValue(1), 1, Len(arrayVal.GetValue(1)) - 3)
+            objSMS.To.Add(New Recipient(strMobileNo))
         Next
 
         ' "[|]" is the stored form of a line break in the message.
@@ -197,8 +194,6 @@ Public Class frmMain
         Cursor.Hide()
 
         MsgBox("Message sent.", vbInformation, "Information:")
-
-        Return
     End Sub
 
     Private Sub MenuItem14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem14.Click
@@ -387,7 +382,6 @@ Public Class frmMain
                 tmpNum = Replace(tmpNum, "[:]", "; ")
                 tmpNum = Replace(tmpNum, "[", "")
                 tmpNum = Replace(tmpNum, "]", "")
-                tmpNum = Mid(tmpNum, 1)
 
             End If
 

@@ -24,28 +24,28 @@ Public Class frmGroups
     End Sub
     Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
         Dim objfrm As frmAddGroup
-        Dim strType As String
+        Dim strRecord As String
         ' Member nodes carry an empty Tag, and group nodes carry the whole record. When a member
         ' is selected, the record comes from its parent.
         If TreeView1.SelectedNode.Tag = "" Then
-            strType = TreeView1.SelectedNode.Parent.Tag
+            strRecord = TreeView1.SelectedNode.Parent.Tag
         Else
-            strType = TreeView1.SelectedNode.Tag
+            strRecord = TreeView1.SelectedNode.Tag
         End If
         Dim i As Short
-        Dim intPos As Short = InStr(strType, "~}")
+        Dim intPos As Short = InStr(strRecord, "~}")
         ' A record holds five leading characters, then the group name up to "~}". If "~}" sits at
         ' position 12, the name is characters 6 to 11.
-        GlobalVar.grp_Name = Mid(strType, 6, intPos - 6)
+        GlobalVar.grp_Name = Mid(strRecord, 6, intPos - 6)
         ' The member list starts three characters after "~}": the two marker characters and one
         ' more are skipped.
-        GlobalVar.grp_Members = Mid(strType, intPos + 3)
+        GlobalVar.grp_Members = Mid(strRecord, intPos + 3)
         ' Gathers every other group's record, each followed by "[@]", so the group being edited is
         ' left out. A visit left by Back must not leave its records behind.
         GlobalVar.g_strGrp = ""
         For i = 0 To TreeView1.Nodes.Count - 1
             If TreeView1.Nodes(i).Tag <> "" And _
-                TreeView1.Nodes(i).Tag <> strType Then
+                TreeView1.Nodes(i).Tag <> strRecord Then
                 GlobalVar.g_strGrp = GlobalVar.g_strGrp & TreeView1.Nodes(i).Tag & "[@]"
             End If
         Next

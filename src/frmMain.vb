@@ -221,15 +221,15 @@ Public Class frmMain
     Private Sub MenuItem12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem12.Click
 
         Dim strSMSData As String = ""
-        Dim dateNow As DateTime
+        Dim dtVal As DateTime
         Dim i As Integer
 
         If MsgBox("Are you sure you want to delete all sent scheduled SMS?", vbYesNo, "Confirmation:") = vbYes Then
 
             ' Only entries later than now are kept. Anything due now or earlier is dropped.
             For i = 0 To TreeView1.Nodes.Count - 1
-                dateNow = CDate(TreeView1.Nodes(i).Text)
-                If dateNow > Now Then strSMSData = strSMSData & TreeView1.Nodes(i).Text & "[~]" & TreeView1.Nodes(i).Tag & "[@]"
+                dtVal = CDate(TreeView1.Nodes(i).Text)
+                If dtVal > Now Then strSMSData = strSMSData & TreeView1.Nodes(i).Text & "[~]" & TreeView1.Nodes(i).Tag & "[@]"
             Next
 
             Dim objTW As TextWriter = New StreamWriter(GlobalVar.AppPath & "\sms.dat")
@@ -293,7 +293,7 @@ Public Class frmMain
 
     End Sub
 
-    Private Sub Form3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim tmpRunSender As String
         Dim objTR As TextReader = New StreamReader(GlobalVar.AppPath & "\app.dat")
         tmpRunSender = objTR.ReadToEnd()

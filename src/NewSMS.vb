@@ -64,7 +64,7 @@ Public Class NewSMS
         Next
 
         If strTo = "" Or txtMsg.Text = "" Then
-            MsgBox("Recipients and Message should not be empty.", 64, "Information:")
+            MsgBox("Recipients and Message should not be empty.", vbInformation, "Information:")
             txtMsg.Focus()
             Exit Sub
         End If

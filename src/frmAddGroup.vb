@@ -35,14 +35,14 @@ Public Class frmAddGroup
 
         Else
             If lstMembers.Nodes.Count = 0 Or txtGrpName.Text = "" Then
-                MsgBox("Contact Group Name and Members should not be empty.", 64, "Information:")
+                MsgBox("Contact Group Name and Members should not be empty.", vbInformation, "Information:")
                 txtGrpName.Focus()
                 Exit Sub
             End If
 
             ' Looks for the typed name between ";" marks in g_strName, so only a whole name matches.
             If InStr(g_strName & ";", ";" & txtGrpName.Text & ";") > 0 Then
-                MsgBox("Contact Group Name already exists. Please assign another.", 64, "Information:")
+                MsgBox("Contact Group Name already exists. Please assign another.", vbInformation, "Information:")
                 txtGrpName.Focus()
                 Exit Sub
             End If

@@ -15,7 +15,7 @@ Public Class frmSMSVote
 
     Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
         If txtNumber.Text = "" Or txtVote.Text = "" Then
-            MsgBox("Number and Vote should not be empty.", 64, "Information:")
+            MsgBox("Number and Vote should not be empty.", vbInformation, "Information:")
             txtNumber.Focus()
             Exit Sub
         End If
